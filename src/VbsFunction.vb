@@ -103,7 +103,7 @@ Public Class VbsFunction
                 ' After a tens digit of 2 to 9, ones of 1, 4 and 5 take the spoken forms listed
                 ' below instead of the plain table word.
                 If ((C1 = 1) Or (C1 = 4) Or (C1 = 5)) Then
-                    If C1 = 1 Then dtemp = dtemp + " " + Chu(C2) + " mươi một "
+                    If C1 = 1 Then dtemp = dtemp + " " + Chu(C2) + " mươi mốt "
                     If C1 = 4 Then dtemp = dtemp + " " + Chu(C2) + " mươi tư "
                     If C1 = 5 Then dtemp = dtemp + " " + Chu(C2) + " mươi lăm "
                 Else
