@@ -160,17 +160,17 @@ Public Class VbsFunction
             Else
                 If (C3 > 0) Then
                     If ((C1 = 1) Or (C1 = 4) Or (C1 = 5)) Then
-                        If C1 = 1 Then ltemp = ltemp + " " + Chu(C2) + " mười một "
-                        If C1 = 4 Then ltemp = ltemp + " " + Chu(C2) + " mười tư "
-                        If C1 = 5 Then ltemp = ltemp + " " + Chu(C2) + " mười lăm "
+                        If C1 = 1 Then ltemp = ltemp + " " + Chu(C2) + " mươi mốt "
+                        If C1 = 4 Then ltemp = ltemp + " " + Chu(C2) + " mươi tư "
+                        If C1 = 5 Then ltemp = ltemp + " " + Chu(C2) + " mươi lăm "
                     Else
                         ltemp = ltemp + " " + Chu(C2) + " mươi " & IIf(C1 > 0, Chu(C1), "")
                     End If
                 Else
                     If ((C1 = 1) Or (C1 = 4) Or (C1 = 5)) Then
-                        If C1 = 1 Then ltemp = ltemp + Chu(C2) + " mười một "
-                        If C1 = 4 Then ltemp = ltemp + Chu(C2) + " mười tư "
-                        If C1 = 5 Then ltemp = ltemp + Chu(C2) + " mười lăm "
+                        If C1 = 1 Then ltemp = ltemp + Chu(C2) + " mươi mốt "
+                        If C1 = 4 Then ltemp = ltemp + Chu(C2) + " mươi tư "
+                        If C1 = 5 Then ltemp = ltemp + Chu(C2) + " mươi lăm "
                     Else
                         ltemp = Chu(C2) + " mươi " & IIf(C1 > 0, Chu(C1), "")
                     End If
