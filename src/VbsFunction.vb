@@ -3,7 +3,6 @@ Public Class VbsFunction
 #Region "Đổi số ra chữ"
     Public Function DichSo(ByVal VarSo As Decimal) As String
         Dim Ty, Trieu, Ngan As Decimal
-        Dim ChuSo As String
         ' Int floors each quotient, so 1,234,567,890 splits into Ty=1, Trieu=234, Ngan=567 and a
         ' remainder of 890. Ty must stay below 10,000, because DichNghin reads at most four
         ' digits.
@@ -59,13 +58,10 @@ Public Class VbsFunction
 
         ' Every piece carries its own padding spaces, so joined pieces leave doubled spaces that
         ' are merged here.
-        ChuSo = Trim(dtemp).Replace("  ", " ") + " đồng chẵn."
-
-        Return ChuSo
+        Return Trim(dtemp).Replace("  ", " ") + " đồng chẵn."
     End Function
 
     Private Function DichNghin(ByVal Varnumber As Decimal) As String
-        Dim ChuSo As String
         Dim C1, C2, C3, C4 As Byte
         Dim Chu(9) As String
         ' Chu(0) stays empty. Every lookup is guarded so a zero digit never reads it.
@@ -121,12 +117,10 @@ Public Class VbsFunction
 
         ' A lone digit returns its bare word, and zero returns "không".
         If ((C4 = 0) And (C3 = 0) And (C2 = 0)) Then dtemp = IIf(C1 = 0, " không ", Chu(C1))
-        ChuSo = Trim(dtemp)
-        Return ChuSo
+        Return Trim(dtemp)
     End Function
 
     Private Function DichTram(ByVal Varnumber As Decimal) As String
-        Dim ChuSo As String
         Dim C1, C2, C3 As Byte
         Dim Chu(9) As String
         Chu(1) = "một" : Chu(2) = "hai" : Chu(3) = "ba" : Chu(4) = "bốn" : Chu(5) = "năm"
@@ -184,8 +178,7 @@ Public Class VbsFunction
         End If
 
         If ((C3 = 0) And (C2 = 0)) Then ltemp = IIf(C1 = 0, " không ", Chu(C1))
-        ChuSo = Trim(ltemp)
-        Return ChuSo
+        Return Trim(ltemp)
     End Function
 
 #End Region
